@@ -1,0 +1,161 @@
+Imports System.CodeDom
+Imports System.IO
+Imports System.Xml
+
+Public Class frm_main
+    Dim obj As New clsMain
+    Dim forceClose As Boolean = False
+    Dim patterns As Collection
+
+    Private Sub OpenConnectAutoPrintToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenConnectAutoPrintToolStripMenuItem.Click
+        Me.Visible = True
+    End Sub
+
+    Private Sub QuitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles QuitToolStripMenuItem.Click
+        forceClose = True
+        Me.Close()
+    End Sub
+
+    Private Sub NotifyIcon1_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles NotifyIcon1.MouseDoubleClick
+        Me.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action stored in the selected row's Tag again and shows its result in the Result
+    ''' column (sub-item 2).
+    ''' </summary>
+    Private Sub ReexecuteActionToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReexecuteActionToolStripMenuItem.Click
+        If (ListView1.SelectedItems.Count > 0) Then
+            Dim item As ListViewItem = ListView1.SelectedItems(0)
+            Dim action As clsAction = item.Tag
+            action.execute(obj.objPref)
+            item.SubItems(2).Text = action.result
+
+            If action.success Then
+                item.ForeColor = Color.Green
+            Else
+                item.ForeColor = Color.Red
+            End If
+        End If
+    End Sub
+
+    Sub New()
+        ' cet appel est requis par le concepteur.
+        InitializeComponent()
+
+        ' An invalid directory leaves the watcher without a path, but the form still opens so it
+        ' can be fixed in configuration.
+        Dim directory As String = clsPref.getInstance(Application.StartupPath).getParam("download_directory")
+        Try
+            FileSystemWatcher1.Path = directory
+        Catch ex As Exception
+            MessageBox.Show("Download directory is incorrect, please click on button configuration")
+        End Try
+        ' Patterns are read once here and reused for every file.
+        patterns = clsPref.getInstance(Application.StartupPath).getPatterns()
+        ' Ajoutez une initialisation quelconque après l'appel InitializeComponent().
+    End Sub
+
+    ''' <summary>
+    ''' The watcher's SynchronizingObject is the form, so these handlers run on the UI thread and
+    ''' can update ListView1 directly.
+    ''' </summary>
+    Private Sub FileSystemWatcher1_Created(sender As Object, e As FileSystemEventArgs) Handles FileSystemWatcher1.Created
+        obj.log("File created : " & e.FullPath)
+
+        If (Not e.FullPath.EndsWith(".tmp")) Then
+            If (Not e.FullPath.EndsWith("crdownload")) Then
+                ' Waits until the writer releases the file before printing it.
+                Tool.WaitReady(e.FullPath)
+                obj.log("WaitReady for : " & e.FullPath)
+                processFile(e.FullPath)
+                obj.log("File processed : " & e.FullPath)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A renamed file is processed without waiting, and processFile repeats the temporary-name
+    ''' checks.
+    ''' </summary>
+    Private Sub FileSystemWatcher1_Renamed(sender As Object, e As RenamedEventArgs) Handles FileSystemWatcher1.Renamed
+        obj.log("File created : " & e.FullPath)
+        processFile(e.FullPath)
+    End Sub
+
+    Sub processFile(ByVal filePath As String)
+        If (filePath.EndsWith(".tmp") = False) Then
+            If (filePath.EndsWith("crdownload") = False) Then
+
+                ' Patterns are tried in configured order and only the first match prints; new rows
+                ' go on top.
+                For Each pattern As XmlNode In patterns
+                    If (patternMatches(pattern, filePath)) Then
+                        Dim result As String = executePattern(pattern, filePath)
+
+                        Dim item As New ListViewItem
+                        item.Text = Now.ToString
+                        item.SubItems.Add(Path.GetFileName(filePath))
+                        item.SubItems.Add(result)
+                        ListView1.Items.Insert(0, item)
+                        Exit Sub
+                    End If
+                Next
+
+                Dim ignored_item As New ListViewItem
+                ignored_item.Text = Now.ToString
+                ignored_item.SubItems.Add(Path.GetFileName(filePath))
+                ignored_item.SubItems.Add("File ignored")
+                ListView1.Items.Insert(0, ignored_item)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Case-insensitive substring test: pattern 'invoice' matches 'Invoice_42.pdf'. An empty
+    ''' pattern never matches.
+    ''' </summary>
+    Function patternMatches(pattern As XmlElement, filePath As String) As Boolean
+        Dim fileName As String = Path.GetFileName(filePath)
+        Dim patternText As String = pattern.Attributes("pattern").Value
+        If (patternText <> "" And fileName.IndexOf(patternText, 0, StringComparison.CurrentCultureIgnoreCase) > -1) Then
+            Return True
+        Else
+            Return False
+        End If
+    End Function
+
+    Function executePattern(pattern As Object, filePath As Object) As String
+        Dim printerType As String = "PDF"
+        ' A printer value starting with '[ZPL]' selects the label printer, so the value must be at
+        ' least five characters long.
+        If (pattern.Attributes("printer").Value.ToString.Substring(0, 5) = "[ZPL]") Then printerType = "ZPL"
+
+
+        If (printerType = "PDF") Then
+            Dim objPdf As Object = New clsPdf
+            Return objPdf.sendToPrinter(pattern.Attributes("printer").Value, filePath, clsPref.getInstance(Application.StartupPath).getParam("foxit_path"))
+
+        ElseIf (printerType = "ZPL") Then
+
+            Dim objZpl As New ClsZpl
+            ' Substring(6) drops the prefix and one separator: '[ZPL] Zebra1' gives 'Zebra1'.
+            Return objZpl.print(pattern.Attributes("printer").Value.Substring(6), filePath)
+
+        End If
+    End Function
+
+    Private Sub FileSystemWatcher1_Changed(sender As Object, e As FileSystemEventArgs) Handles FileSystemWatcher1.Changed
+
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim configuration As New frm_configuration
+        configuration.ShowDialog()
+    End Sub
+
+    Private Sub frm_main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+
+    End Sub
+End Class
