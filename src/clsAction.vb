@@ -23,6 +23,14 @@ Public Class clsAction
         ' Cleared first so success from an earlier run never carries over.
         Me.success = False
         Try
+            ' The same rule as frm_main.executePattern: '[ZPL] MODEL' is a label printer, anything
+            ' else a printer name for the Foxit reader.
+            If cmd.StartsWith("[ZPL]") Then
+                Me.result = New ClsZpl().print(cmd.Substring(6), filePath)
+            Else
+                Me.result = New clsPdf().sendToPrinter(cmd, filePath, pref.getParam("foxit_path"))
+            End If
+            Me.success = True
         Catch ex As Exception
             Me.result = "Error : " & ex.Message
             Me.success = False

@@ -43,6 +43,16 @@ Public Class frm_main
         ' cet appel est requis par le concepteur.
         InitializeComponent()
 
+        obj.objPref = clsPref.getInstance(Application.StartupPath)
+        loadPref()
+        ' Ajoutez une initialisation quelconque après l'appel InitializeComponent().
+    End Sub
+
+    ''' <summary>
+    ''' Reads the download directory and the patterns from pref.xml, at start and again after the
+    ''' configuration is saved.
+    ''' </summary>
+    Sub loadPref()
         ' An invalid directory leaves the watcher without a path, but the form still opens so it
         ' can be fixed in configuration.
         Dim directory As String = clsPref.getInstance(Application.StartupPath).getParam("download_directory")
@@ -51,9 +61,8 @@ Public Class frm_main
         Catch ex As Exception
             MessageBox.Show("Download directory is incorrect, please click on button configuration")
         End Try
-        ' Patterns are read once here and reused for every file.
+        ' Patterns are read here and reused for every file until the configuration is saved again.
         patterns = clsPref.getInstance(Application.StartupPath).getPatterns()
-        ' Ajoutez une initialisation quelconque après l'appel InitializeComponent().
     End Sub
 
     ''' <summary>
@@ -97,6 +106,7 @@ Public Class frm_main
                         item.Text = Now.ToString
                         item.SubItems.Add(Path.GetFileName(filePath))
                         item.SubItems.Add(result)
+                        item.Tag = New clsAction(pattern.Attributes("pattern").Value, filePath, pattern.Attributes("printer").Value)
                         ListView1.Items.Insert(0, item)
                         Exit Sub
                     End If
@@ -151,7 +161,33 @@ Public Class frm_main
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim configuration As New frm_configuration
-        configuration.ShowDialog()
+        If configuration.ShowDialog() = DialogResult.OK Then loadPref()
+    End Sub
+
+    ''' <summary>
+    ''' The file that the API hands over lands in the download directory, where the watcher prints
+    ''' it; errors are only logged so the timer goes on.
+    ''' </summary>
+    Private Sub Timer_api_Tick(sender As Object, e As EventArgs) Handles Timer_api.Tick
+        Try
+            Dim filePath As String = New clsApi().checkApi()
+            If filePath <> "" Then obj.log("File downloaded from API : " & filePath)
+        Catch ex As Exception
+            obj.log("API error : " & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The close box only hides the window to the tray; Quit sets forceClose to end the program.
+    ''' </summary>
+    Private Sub frm_main_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If Not forceClose Then
+            e.Cancel = True
+            Me.Visible = False
+        Else
+            ' Mono does not add the tray icon to components, so the form's Dispose misses it.
+            NotifyIcon1.Dispose()
+        End If
     End Sub
 
     Private Sub frm_main_Load(sender As Object, e As EventArgs) Handles MyBase.Load

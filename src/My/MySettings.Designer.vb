@@ -32,4 +32,15 @@ Namespace My
             End Get
         End Property
     End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
+        Friend ReadOnly Property Settings() As Global.ConnectAutoPrint.My.MySettings
+            Get
+                Return Global.ConnectAutoPrint.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
