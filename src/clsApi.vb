@@ -7,8 +7,7 @@ Imports Newtonsoft.Json
 Public Class clsApi
 
     ''' <summary>
-    ''' Shared by every instance, so the token is fetched once and reused for the rest of the
-    ''' process.
+    ''' Shared by every instance, so the token is fetched once and reused until the API refuses it.
     ''' </summary>
     Protected Shared token As String = ""
 
@@ -44,11 +43,19 @@ Public Class clsApi
 
         request.PreAuthenticate = True
 
-        ' Non-success HTTP statuses throw a WebException here.
-        Dim res As HttpWebResponse = request.GetResponse()
+        ' Non-success HTTP statuses throw a WebException here; a refused token is dropped, so the
+        ' next poll fetches a new one.
+        Dim res As HttpWebResponse
+        Try
+            res = request.GetResponse()
+        Catch ex As WebException When TypeOf ex.Response Is HttpWebResponse AndAlso CType(ex.Response, HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized
+            token = ""
+            Throw
+        End Try
 
         Dim stream As New StreamReader(res.GetResponseStream)
         Dim str = stream.ReadToEnd
+        res.Close()
 
         ' Parse the JSON response
         Dim jsonResponse As Object = JsonConvert.DeserializeObject(Of Dictionary(Of String, Object))(str)
@@ -87,7 +94,9 @@ Public Class clsApi
         Dim request As WebRequest = WebRequest.Create(api_url & "/rest/V1/integration/admin/token")
         request.Method = "POST"
         request.ContentType = "application/json"
-        request.GetRequestStream().Write(Encoding.UTF8.GetBytes(credentials), 0, Encoding.UTF8.GetBytes(credentials).Length)
+        Dim requestStream As Stream = request.GetRequestStream()
+        requestStream.Write(Encoding.UTF8.GetBytes(credentials), 0, Encoding.UTF8.GetBytes(credentials).Length)
+        requestStream.Close()
 
         Dim res As HttpWebResponse = request.GetResponse()
 
@@ -95,6 +104,7 @@ Public Class clsApi
         ' The token endpoint answers with a JSON string literal, so stripping quotes turns
         ' "abc123" into abc123.
         token = stream.ReadToEnd.Replace("""", "")
+        res.Close()
 
         ' An empty reply throws instead of caching an empty token.
         If token = "" Then

@@ -20,7 +20,7 @@ Public Class clsPref
 
         If (Not IO.File.Exists(xmlPath)) Then
             MsgBox("Unable to load pref file from " & xmlPath)
-            Stop
+            End
         End If
         loadDoc()
     End Sub

@@ -27,10 +27,12 @@ Public Class ClsZpl
         ' Open the connection - physical connection is established here.
         usbConnection.Open()
 
-        usbConnection.Write(System.Text.Encoding.UTF8.GetBytes(zplData))
-
-        ' Close the connection to release resources.
-        usbConnection.Close()
+        Try
+            usbConnection.Write(System.Text.Encoding.UTF8.GetBytes(zplData))
+        Finally
+            ' Close the connection to release resources.
+            usbConnection.Close()
+        End Try
         Return "ZPL document printed"
     End Function
 

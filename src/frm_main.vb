@@ -137,9 +137,8 @@ Public Class frm_main
 
     Function executePattern(pattern As Object, filePath As Object) As String
         Dim printerType As String = "PDF"
-        ' A printer value starting with '[ZPL]' selects the label printer, so the value must be at
-        ' least five characters long.
-        If (pattern.Attributes("printer").Value.ToString.Substring(0, 5) = "[ZPL]") Then printerType = "ZPL"
+        ' A printer value starting with '[ZPL]' selects the label printer.
+        If (pattern.Attributes("printer").Value.ToString.StartsWith("[ZPL]")) Then printerType = "ZPL"
 
 
         If (printerType = "PDF") Then

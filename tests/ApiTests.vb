@@ -8,7 +8,7 @@ Public Class ApiServer
     Implements IDisposable
     Public ReadOnly Url As String = "http://127.0.0.1:" & freePort()
     Public ReadOnly Queue As String = Path.Combine(Root, "queue")
-    Private ReadOnly server As Process
+    Private server As Process
 
     Shared Function freePort() As Integer
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
@@ -19,6 +19,10 @@ Public Class ApiServer
 
     Sub New()
         Directory.CreateDirectory(Queue)
+        launch()
+    End Sub
+
+    Sub launch()
         Dim start As New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PrintApiServer.exe"),
                                           New Uri(Url).Port & " admin secret """ & Queue & """")
         start.UseShellExecute = False
@@ -37,6 +41,15 @@ Public Class ApiServer
         pref.saveParam("api_password", "secret")
         Return pref
     End Function
+
+    ''' <summary>
+    ''' The new server process knows none of the tokens handed out before.
+    ''' </summary>
+    Sub restart()
+        Dispose()
+        server.WaitForExit()
+        launch()
+    End Sub
 
     Sub Dispose() Implements IDisposable.Dispose
         server.Kill()
@@ -68,6 +81,10 @@ Public Class ApiTests
         File.WriteAllBytes(Path.Combine(server.Queue, "doc.pdf"), {1, 2, 0, 255})
         Assert.NotEqual("", New clsApi().checkApi())
         Assert.Equal({1, 2, 0, 255}, File.ReadAllBytes(Path.Combine(DownloadDir, "doc.pdf")))
+        Assert.Equal("", New clsApi().checkApi())
+
+        server.restart()
+        Assert.Throws(Of WebException)(Function() New clsApi().checkApi())
         Assert.Equal("", New clsApi().checkApi())
     End Sub
 

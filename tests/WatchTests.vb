@@ -13,6 +13,10 @@ Public Class WatchTests
         Dim row = drop(form, "Invoice_1.pdf", "%PDF-1.4")
         Assert.Equal("Sent to Office", row.SubItems(2).Text)
         Assert.True(pumpUntil(Function() File.Exists(Path.Combine(FoxitSpool, "Invoice_1.pdf"))))
+
+        clsPref.getInstance(Root).addPattern("memo", "HP", "PDF")
+        form.loadPref()
+        Assert.Equal("Sent to HP", drop(form, "memo_1.pdf", "%PDF-1.4").SubItems(2).Text)
         quit(form)
     End Sub
 
