@@ -8,8 +8,6 @@ Public Class Tool
     ''' counts as ready.
     ''' </summary>
     Public Shared Function WaitReady(ByVal fileName As String) As Boolean
-        Dim tries As Integer = 0
-
         While True
             Try
                 If Not File.Exists(fileName) Then
@@ -25,7 +23,6 @@ Public Class Tool
             End Try
 
             Thread.Sleep(500)
-            tries += 1
         End While
     End Function
 
