@@ -1,4 +1,3 @@
-Imports System.CodeDom
 Imports System.IO
 Imports System.Xml
 
@@ -142,7 +141,7 @@ Public Class frm_main
 
 
         If (printerType = "PDF") Then
-            Dim objPdf As Object = New clsPdf
+            Dim objPdf As New clsPdf
             Return objPdf.sendToPrinter(pattern.Attributes("printer").Value, filePath, clsPref.getInstance(Application.StartupPath).getParam("foxit_path"))
 
         ElseIf (printerType = "ZPL") Then
