@@ -24,7 +24,7 @@ Public Class clsApi
 
         ' All three settings are required; any one left empty means nothing is set up, so an empty
         ' path is returned.
-        If Not (api_url <> "" AndAlso api_login <> "") OrElse api_password = "" Then
+        If api_url = "" OrElse api_login = "" OrElse api_password = "" Then
 
             Return ""
         End If
