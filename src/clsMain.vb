@@ -10,12 +10,12 @@ Public Class clsMain
         ' The log sits beside the executable; AppendText creates it when missing.
         strPath = IO.Path.Combine(Application.StartupPath, "log.txt")
 
-        Dim File As System.IO.StreamWriter
-        File = IO.File.AppendText(strPath)
+        Dim writer As System.IO.StreamWriter
+        writer = IO.File.AppendText(strPath)
 
 
-        File.WriteLine(msg)
-        File.Close()
+        writer.WriteLine(msg)
+        writer.Close()
     End Sub
 
 End Class
